@@ -24,7 +24,7 @@ Partial Class frmBunkatu
     Private Sub InitializeComponent()
         Me.TableLayoutPanel1 = New System.Windows.Forms.TableLayoutPanel
         Me.GroupBox1 = New System.Windows.Forms.GroupBox
-        Me.txtFileName = New GarrolioTextBoxEx.GarrolioTextBoxEx
+        Me.txtFileName = New WakoTextBoxEx.WakoTextBoxEx
         Me.cmdGet = New System.Windows.Forms.Button
         Me.cmdSansyo = New System.Windows.Forms.Button
         Me.Label1 = New System.Windows.Forms.Label
@@ -37,7 +37,7 @@ Partial Class frmBunkatu
         Me.Panel2 = New System.Windows.Forms.Panel
         Me.cmdCut = New System.Windows.Forms.Button
         Me.Label2 = New System.Windows.Forms.Label
-        Me.cmbBunkatu = New GarrolioCombBoxEx.GarrolioComboBoxEx
+        Me.cmbBunkatu = New WakoCombBoxEx.WakoComboBoxEx
         Me.Panel3 = New System.Windows.Forms.Panel
         Me.cmdCreate = New System.Windows.Forms.Button
         Me.cmdOut = New System.Windows.Forms.Button
@@ -286,7 +286,7 @@ Partial Class frmBunkatu
     End Sub
     Friend WithEvents TableLayoutPanel1 As System.Windows.Forms.TableLayoutPanel
     Friend WithEvents GroupBox1 As System.Windows.Forms.GroupBox
-    Friend WithEvents txtFileName As GarrolioTextBoxEx.GarrolioTextBoxEx
+    Friend WithEvents txtFileName As WakoTextBoxEx.WakoTextBoxEx
     Friend WithEvents cmdGet As System.Windows.Forms.Button
     Friend WithEvents cmdSansyo As System.Windows.Forms.Button
     Friend WithEvents Label1 As System.Windows.Forms.Label
@@ -298,7 +298,7 @@ Partial Class frmBunkatu
     Friend WithEvents Panel2 As System.Windows.Forms.Panel
     Friend WithEvents cmdCut As System.Windows.Forms.Button
     Friend WithEvents Label2 As System.Windows.Forms.Label
-    Friend WithEvents cmbBunkatu As GarrolioCombBoxEx.GarrolioComboBoxEx
+    Friend WithEvents cmbBunkatu As WakoCombBoxEx.WakoComboBoxEx
     Friend WithEvents dgvData2 As System.Windows.Forms.DataGridView
     Friend WithEvents Panel3 As System.Windows.Forms.Panel
     Friend WithEvents cmdCreate As System.Windows.Forms.Button

@@ -24,25 +24,25 @@ Partial Class frmOption
     Private Sub InitializeComponent()
         Me.GroupBox1 = New System.Windows.Forms.GroupBox
         Me.cmdForder = New System.Windows.Forms.Button
-        Me.txtUserBankSaveForder = New GarrolioTextBoxEx.GarrolioTextBoxEx
+        Me.txtUserBankSaveForder = New WakoTextBoxEx.WakoTextBoxEx
         Me.Label13 = New System.Windows.Forms.Label
-        Me.txtUserBankSyubetuCode = New GarrolioTextBoxEx.GarrolioTextBoxEx
+        Me.txtUserBankSyubetuCode = New WakoTextBoxEx.WakoTextBoxEx
         Me.Label12 = New System.Windows.Forms.Label
-        Me.txtUserBankDataSet = New GarrolioTextBoxEx.GarrolioTextBoxEx
+        Me.txtUserBankDataSet = New WakoTextBoxEx.WakoTextBoxEx
         Me.Label11 = New System.Windows.Forms.Label
-        Me.cmbUserBankKozaSyubetu = New GarrolioCombBoxEx.GarrolioComboBoxEx
-        Me.txtUserBankFileName = New GarrolioTextBoxEx.GarrolioTextBoxEx
+        Me.cmbUserBankKozaSyubetu = New WakoCombBoxEx.WakoComboBoxEx
+        Me.txtUserBankFileName = New WakoTextBoxEx.WakoTextBoxEx
         Me.Label8 = New System.Windows.Forms.Label
-        Me.txtUserBankKozaNumber = New GarrolioTextBoxEx.GarrolioTextBoxEx
+        Me.txtUserBankKozaNumber = New WakoTextBoxEx.WakoTextBoxEx
         Me.Label7 = New System.Windows.Forms.Label
         Me.Label6 = New System.Windows.Forms.Label
-        Me.txtUserBankShitenCode = New GarrolioTextBoxEx.GarrolioTextBoxEx
+        Me.txtUserBankShitenCode = New WakoTextBoxEx.WakoTextBoxEx
         Me.Label4 = New System.Windows.Forms.Label
-        Me.txtUserBankCode = New GarrolioTextBoxEx.GarrolioTextBoxEx
+        Me.txtUserBankCode = New WakoTextBoxEx.WakoTextBoxEx
         Me.Label3 = New System.Windows.Forms.Label
-        Me.txtUserBankItakuName = New GarrolioTextBoxEx.GarrolioTextBoxEx
+        Me.txtUserBankItakuName = New WakoTextBoxEx.WakoTextBoxEx
         Me.Label2 = New System.Windows.Forms.Label
-        Me.txtUserBankItakuNumber = New GarrolioTextBoxEx.GarrolioTextBoxEx
+        Me.txtUserBankItakuNumber = New WakoTextBoxEx.WakoTextBoxEx
         Me.Label1 = New System.Windows.Forms.Label
         Me.cmdCancel = New System.Windows.Forms.Button
         Me.cmdSave = New System.Windows.Forms.Button
@@ -329,25 +329,25 @@ Partial Class frmOption
     End Sub
     Friend WithEvents GroupBox1 As System.Windows.Forms.GroupBox
     Friend WithEvents cmdForder As System.Windows.Forms.Button
-    Friend WithEvents txtUserBankSaveForder As GarrolioTextBoxEx.GarrolioTextBoxEx
+    Friend WithEvents txtUserBankSaveForder As WakoTextBoxEx.WakoTextBoxEx
     Friend WithEvents Label13 As System.Windows.Forms.Label
-    Friend WithEvents txtUserBankSyubetuCode As GarrolioTextBoxEx.GarrolioTextBoxEx
+    Friend WithEvents txtUserBankSyubetuCode As WakoTextBoxEx.WakoTextBoxEx
     Friend WithEvents Label12 As System.Windows.Forms.Label
-    Friend WithEvents txtUserBankDataSet As GarrolioTextBoxEx.GarrolioTextBoxEx
+    Friend WithEvents txtUserBankDataSet As WakoTextBoxEx.WakoTextBoxEx
     Friend WithEvents Label11 As System.Windows.Forms.Label
-    Friend WithEvents cmbUserBankKozaSyubetu As GarrolioCombBoxEx.GarrolioComboBoxEx
-    Friend WithEvents txtUserBankFileName As GarrolioTextBoxEx.GarrolioTextBoxEx
+    Friend WithEvents cmbUserBankKozaSyubetu As WakoCombBoxEx.WakoComboBoxEx
+    Friend WithEvents txtUserBankFileName As WakoTextBoxEx.WakoTextBoxEx
     Friend WithEvents Label8 As System.Windows.Forms.Label
-    Friend WithEvents txtUserBankKozaNumber As GarrolioTextBoxEx.GarrolioTextBoxEx
+    Friend WithEvents txtUserBankKozaNumber As WakoTextBoxEx.WakoTextBoxEx
     Friend WithEvents Label7 As System.Windows.Forms.Label
     Friend WithEvents Label6 As System.Windows.Forms.Label
-    Friend WithEvents txtUserBankShitenCode As GarrolioTextBoxEx.GarrolioTextBoxEx
+    Friend WithEvents txtUserBankShitenCode As WakoTextBoxEx.WakoTextBoxEx
     Friend WithEvents Label4 As System.Windows.Forms.Label
-    Friend WithEvents txtUserBankCode As GarrolioTextBoxEx.GarrolioTextBoxEx
+    Friend WithEvents txtUserBankCode As WakoTextBoxEx.WakoTextBoxEx
     Friend WithEvents Label3 As System.Windows.Forms.Label
-    Friend WithEvents txtUserBankItakuName As GarrolioTextBoxEx.GarrolioTextBoxEx
+    Friend WithEvents txtUserBankItakuName As WakoTextBoxEx.WakoTextBoxEx
     Friend WithEvents Label2 As System.Windows.Forms.Label
-    Friend WithEvents txtUserBankItakuNumber As GarrolioTextBoxEx.GarrolioTextBoxEx
+    Friend WithEvents txtUserBankItakuNumber As WakoTextBoxEx.WakoTextBoxEx
     Friend WithEvents Label1 As System.Windows.Forms.Label
     Friend WithEvents cmdCancel As System.Windows.Forms.Button
     Friend WithEvents cmdSave As System.Windows.Forms.Button

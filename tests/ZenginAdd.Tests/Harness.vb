@@ -1,0 +1,87 @@
+Imports System.Reflection
+Imports System.Threading
+
+''' <summary>
+''' Runs a test's steps on a thread of their own, where a WinForms timer answers every modal
+''' window that opens, so that no test waits for a person: a message box's text is kept in
+''' Messages and it is answered with the next of Answers (OK when none is left); any other
+''' dialog goes to OnDialog, and one that nobody handles is closed and fails the test.
+''' </summary>
+Friend Module Harness
+    Public Messages As New List(Of String)
+    Public Answers As New Queue(Of DialogResult)
+    Public OnDialog As Func(Of Form, Boolean)
+    Private Unhandled As New List(Of String)
+    Private Handled As New HashSet(Of Form)
+
+    Public Sub Run(ByVal body As Action)
+        Dim failure As Exception = Nothing
+        Messages.Clear()
+        Unhandled.Clear()
+        Handled.Clear()
+        Dim thread As New Thread(
+            Sub()
+                Dim timer As New System.Windows.Forms.Timer With {.Interval = 50}
+                AddHandler timer.Tick, AddressOf Answer
+                timer.Start()
+                Try
+                    body()
+                Catch ex As Exception
+                    failure = ex
+                Finally
+                    timer.Dispose()
+                    For Each f As Form In Application.OpenForms.Cast(Of Form).ToList()
+                        f.Dispose()
+                    Next
+                End Try
+            End Sub)
+        thread.SetApartmentState(ApartmentState.STA)
+        thread.Start()
+        If Not thread.Join(TimeSpan.FromMinutes(2)) Then
+            thread.Abort()
+            Throw New TimeoutException("the test's window did not finish")
+        End If
+        OnDialog = Nothing
+        Answers.Clear()
+        If failure IsNot Nothing Then Throw New Exception(failure.Message, failure)
+        If Unhandled.Count > 0 Then Throw New Exception("no answer for " & String.Join(", ", Unhandled))
+    End Sub
+
+    Private Sub Answer(ByVal sender As Object, ByVal e As EventArgs)
+        For Each f As Form In Application.OpenForms.Cast(Of Form).ToList()
+            If Not f.Modal OrElse Not f.Visible OrElse Handled.Contains(f) Then Continue For
+            Handled.Add(f)
+            If f.GetType().Name = "MessageBoxForm" Then
+                Messages.Add(CStr(f.GetType().GetField("msgbox_text", BindingFlags.Instance Or BindingFlags.NonPublic).GetValue(f)))
+                f.DialogResult = If(Answers.Count > 0, Answers.Dequeue(), DialogResult.OK)
+            ElseIf OnDialog Is Nothing OrElse Not OnDialog(f) Then
+                Unhandled.Add(f.GetType().Name & " " & f.Text)
+                f.Close()
+            End If
+        Next
+    End Sub
+
+    ''' <summary>The trial dialog's own あとで登録 button.</summary>
+    Public Function Later(ByVal f As Form) As Boolean
+        If TypeOf f IsNot ZenginAdd.frmKaniPass Then Return False
+        DirectCast(f, ZenginAdd.frmKaniPass).cmdClose.PerformClick()
+        Return True
+    End Function
+
+    ''' <summary>The program's main form, shown as the start shows it, past the trial dialog.</summary>
+    Public Function ShowMain() As ZenginAdd.frmMain
+        If OnDialog Is Nothing Then OnDialog = AddressOf Later
+        Dim main As ZenginAdd.frmMain = ZenginAdd.My.MyProject.Forms.frmMain
+        main.Show()
+        Return main
+    End Function
+
+    ''' <summary>The settings file beside the program, named after the running exe.</summary>
+    Public Function IniPath() As String
+        Return ZenginAdd.basNetKyoutuu.Get_AppPath2() & "/" & ZenginAdd.basNetKyoutuu.Get_AppExeName2() & ".ini"
+    End Function
+
+    Public Sub WriteIni(ByVal ParamArray lines As String())
+        IO.File.WriteAllText(IniPath(), "[Option]" & vbCrLf & String.Join(vbCrLf, lines) & vbCrLf)
+    End Sub
+End Module
