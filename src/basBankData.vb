@@ -743,7 +743,7 @@ Module basBankData
 
             With edRec
                 .datakubun = sjis.GetBytes("9")
-                .Dummy = sjis.GetBytes(Space(118))
+                .Dummy = sjis.GetBytes(Space(119))
                 .Crlf = sjis.GetBytes(vbCrLf)
             End With
 

@@ -68,6 +68,17 @@ Friend Module Harness
         Return True
     End Function
 
+    ''' <summary>Picks path in an open or save file dialog and presses its open/save button.</summary>
+    Public Function ChooseInFileDialog(ByVal f As Form, ByVal path As String) As Boolean
+        If f.GetType().Name <> "DialogForm" Then Return False
+        Dim flags = BindingFlags.Instance Or BindingFlags.NonPublic
+        Dim owner = f.GetType().GetField("owner", flags).GetValue(f)
+        If TypeOf owner IsNot FileDialog Then Return False
+        CType(GetType(FileDialog).GetField("fileNameComboBox", flags).GetValue(owner), ComboBox).Text = path
+        GetType(FileDialog).GetMethod("OnClickOpenSaveButton", flags).Invoke(owner, {Nothing, EventArgs.Empty})
+        Return True
+    End Function
+
     ''' <summary>The program's main form, shown as the start shows it, past the trial dialog.</summary>
     Public Function ShowMain() As ZenginAdd.frmMain
         If OnDialog Is Nothing Then OnDialog = AddressOf Later
