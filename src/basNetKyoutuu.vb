@@ -27,12 +27,12 @@ Module basNetKyoutuu
          As Integer
 
     Public Declare Auto Function GetPrivateProfileString Lib "KERNEL32.DLL" Alias "GetPrivateProfileString" _
-        (ByVal lpAppName As String, _
-         ByVal lpKeyName As String, _
-         ByVal lpDefault As String, _
+        (<System.Runtime.InteropServices.MarshalAs(System.Runtime.InteropServices.UnmanagedType.LPTStr)> ByVal lpAppName As String, _
+         <System.Runtime.InteropServices.MarshalAs(System.Runtime.InteropServices.UnmanagedType.LPTStr)> ByVal lpKeyName As String, _
+         <System.Runtime.InteropServices.MarshalAs(System.Runtime.InteropServices.UnmanagedType.LPTStr)> ByVal lpDefault As String, _
          ByVal lpReturnedString As System.Text.StringBuilder, _
          ByVal nSize As Integer, _
-         ByVal lpFileName As String) _
+         <System.Runtime.InteropServices.MarshalAs(System.Runtime.InteropServices.UnmanagedType.LPTStr)> ByVal lpFileName As String) _
          As Integer
 
 
@@ -46,10 +46,10 @@ Module basNetKyoutuu
 
     Public Declare Function WritePrivateProfileString Lib "KERNEL32.DLL" _
                                                       Alias "WritePrivateProfileString" _
-                                                      (ByVal lpAppName As String, _
-                                                      ByVal lpKeyName As String, _
-                                                      ByVal lpString As String, _
-                                                      ByVal lpFileName As String _
+                                                      (<System.Runtime.InteropServices.MarshalAs(System.Runtime.InteropServices.UnmanagedType.LPStr)> ByVal lpAppName As String, _
+                                                      <System.Runtime.InteropServices.MarshalAs(System.Runtime.InteropServices.UnmanagedType.LPStr)> ByVal lpKeyName As String, _
+                                                      <System.Runtime.InteropServices.MarshalAs(System.Runtime.InteropServices.UnmanagedType.LPStr)> ByVal lpString As String, _
+                                                      <System.Runtime.InteropServices.MarshalAs(System.Runtime.InteropServices.UnmanagedType.LPStr)> ByVal lpFileName As String _
                                                       ) As Integer
 
 #End Region

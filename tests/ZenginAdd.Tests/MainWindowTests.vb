@@ -9,17 +9,13 @@ Public Class MainWindowTests
                  "UserBankFileName=GASSAN.TXT", "UserBankSyubetuCodde=91", "UserBankSaveForder=" & Folder)
     End Sub
 
-    Private Function ChooseFile(ByVal path As String) As Func(Of Form, Boolean)
-        Return Function(f) Later(f) OrElse ChooseInFileDialog(f, path)
-    End Function
-
     <Fact>
     Public Sub ReadFillsHeaderLabelsAndGridInFileOrder()
         Dim file = Sample(Folder & "/result1.txt")
         Harness.Run(
             Sub()
                 Dim main = ShowMain()
-                OnDialog = ChooseFile(file)
+                FileChoice = file
                 main.cmdSansyo.PerformClick()
                 Assert.Equal(file, main.txtFileName.Text)
                 main.cmdGet.PerformClick()
@@ -110,7 +106,7 @@ Public Class MainWindowTests
                 Assert.Equal({"データを取得してから実行して下さい。"}, Messages)
                 main.txtFileName.Text = Sample(Folder & "/result1.txt")
                 main.cmdGet.PerformClick()
-                OnDialog = ChooseFile(csv)
+                FileChoice = csv
                 main.cmdOut.PerformClick()
                 Assert.Equal(csv & "に保存しました。", Messages.Last())
             End Sub)
