@@ -130,4 +130,14 @@ Friend Module Harness
     Public Sub WriteIni(ByVal ParamArray lines As String())
         IO.File.WriteAllText(IniPath(), "[Option]" & vbCrLf & String.Join(vbCrLf, lines) & vbCrLf)
     End Sub
+
+    ''' <summary>The settings of the window tests: saving beside the program, two split codes.</summary>
+    Public Sub WriteSettings()
+        WriteIni("UserBankItakuNumber=0000000001", "UserBankItakuName=ﾃｽﾄ", "UserBankCode=0005",
+                 "UserBankShitenCode=001", "UserBankKozaSyubetu=1", "UserBankKozaNumber=0000001",
+                 "UserBankFileName=GASSAN.TXT", "UserBankDataSet=DS", "UserBankSyubetuCodde=91",
+                 "UserBankSaveForder=" & ZenginAdd.basNetKyoutuu.Get_AppPath2(),
+                 "BunkatuCode01=101", "BunkatuName01=ﾎﾝﾃﾝ", "BunkatuCode02=202", "BunkatuName02=ｼﾃﾝ",
+                 "BunkatuStart=0", "BunkatuLength=3")
+    End Sub
 End Module

@@ -4,9 +4,7 @@ Public Class MainWindowTests
     Private ReadOnly Folder As String = ZenginAdd.basNetKyoutuu.Get_AppPath2()
 
     Public Sub New()
-        WriteIni("UserBankItakuNumber=0000000001", "UserBankItakuName=ﾃｽﾄ", "UserBankCode=0005",
-                 "UserBankShitenCode=001", "UserBankKozaSyubetu=1", "UserBankKozaNumber=0000001",
-                 "UserBankFileName=GASSAN.TXT", "UserBankSyubetuCodde=91", "UserBankSaveForder=" & Folder)
+        WriteSettings()
     End Sub
 
     <Fact>

@@ -4,12 +4,7 @@ Public Class SettingsTests
     Private ReadOnly Folder As String = ZenginAdd.basNetKyoutuu.Get_AppPath2()
 
     Public Sub New()
-        WriteIni("UserBankItakuNumber=0000000001", "UserBankItakuName=ﾃｽﾄ", "UserBankCode=0005",
-                 "UserBankShitenCode=001", "UserBankKozaSyubetu=1", "UserBankKozaNumber=0000001",
-                 "UserBankFileName=GASSAN.TXT", "UserBankDataSet=DS", "UserBankSyubetuCodde=91",
-                 "UserBankSaveForder=" & Folder,
-                 "BunkatuCode01=101", "BunkatuName01=ﾎﾝﾃﾝ", "BunkatuCode02=202", "BunkatuName02=ｼﾃﾝ",
-                 "BunkatuStart=0", "BunkatuLength=3")
+        WriteSettings()
     End Sub
 
     <Fact>
