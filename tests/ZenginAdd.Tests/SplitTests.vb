@@ -19,6 +19,7 @@ Public Class SplitTests
         Dim out = Folder & "/分割データ-ｼﾃﾝ.txt"
         Dim csv = Folder & "/split.csv"
         IO.File.Delete(out)
+        IO.File.Delete(csv)
         Harness.Run(
             Sub()
                 Within(Of ZenginAdd.frmBunkatu)(
