@@ -43,37 +43,38 @@ Public Class UpdateTests
         IO.File.WriteAllBytes(Site & "/update/ZenginAdd.html", Text.Encoding.GetEncoding(932).GetBytes($"<p>ZenginAdd {version} は公開中です。</p>"))
     End Sub
 
-    ''' <summary>Runs xdotool against the program's own windows; returns what it printed.</summary>
-    Private Shared Function XDo(ByVal args As String) As String
-        Dim p = Process.Start(New ProcessStartInfo("xdotool", args) With {.UseShellExecute = False, .RedirectStandardOutput = True})
+    ''' <summary>The X display of the program's own process: an Xvfb of its own, apart from this runner's windows.</summary>
+    Private Display As String
+
+    ''' <summary>Runs xdotool on the program's display; returns what it printed.</summary>
+    Private Function XDo(ByVal args As String) As String
+        Dim start As New ProcessStartInfo("xdotool", args) With {.UseShellExecute = False, .RedirectStandardOutput = True}
+        start.EnvironmentVariables("DISPLAY") = Display
+        Dim p = Process.Start(start)
         Dim output = p.StandardOutput.ReadToEnd()
         p.WaitForExit()
         Return output
     End Function
 
-    ''' <summary>
-    ''' The X window of the program's control whose text is name, or Nothing; the newest X client
-    ''' (the highest id) is the program, not this runner, whose windows may linger.
-    ''' </summary>
-    Private Shared Function FindWindow(ByVal name As String) As String
+    ''' <summary>The X window of the program's control whose text is name, or Nothing.</summary>
+    Private Function FindWindow(ByVal name As String) As String
         Return XDo("search --onlyvisible --name .").Split({vbLf}, StringSplitOptions.RemoveEmptyEntries) _
-            .OrderByDescending(Function(id) CLng(id)) _
             .FirstOrDefault(Function(id) XDo("getwindowname " & id).TrimEnd(vbLf(0)) = name)
     End Function
 
-    ''' <summary>Waits, at most 30 s, for the control whose text is name, and returns its window.</summary>
-    Private Shared Function WaitForWindow(ByVal name As String) As String
+    ''' <summary>Waits, at most 30 s, until the control whose text is name is there or, with gone, is not.</summary>
+    Private Function WaitForWindow(ByVal name As String, Optional ByVal gone As Boolean = False) As String
         Dim watch = Stopwatch.StartNew()
         Do
             Dim id = FindWindow(name)
-            If id IsNot Nothing Then Return id
-            Assert.True(watch.Elapsed.TotalSeconds < 30, "no window " & name)
+            If (id Is Nothing) = gone Then Return id
+            Assert.True(watch.Elapsed.TotalSeconds < 30, $"window {name} {If(gone, "still there", "not there")}")
             Threading.Thread.Sleep(200)
         Loop
     End Function
 
     ''' <summary>Clicks the control whose text is name, as a person would.</summary>
-    Private Shared Sub Click(ByVal name As String)
+    Private Sub Click(ByVal name As String)
         XDo($"mousemove --window {WaitForWindow(name)} 5 5 click 1")
     End Sub
 
@@ -87,15 +88,21 @@ Public Class UpdateTests
         Dim newExe = IO.File.ReadAllBytes(app & "/ZenginAdd.exe").Concat(Text.Encoding.ASCII.GetBytes("new")).ToArray()
         IO.File.WriteAllBytes(Site & "/update/ZenginAdd.exe", newExe)
         Publish("Ver-9.9.9.9")
-        Dim start As New ProcessStartInfo("mono", $"""{app}/ZenginAdd.exe""") With {.UseShellExecute = False}
-        start.EnvironmentVariables("http_proxy") = Proxy
-        Dim program = Process.Start(start)
+        Dim number = Enumerable.Range(120, 100).First(Function(n) Not IO.File.Exists("/tmp/.X11-unix/X" & n))
+        Display = ":" & number
+        Dim xvfb = Process.Start(New ProcessStartInfo("Xvfb", Display & " -screen 0 1280x1024x24") With {.UseShellExecute = False})
+        Dim program As Process = Nothing
         Try
-            Click("あとで登録(&C)")
             Dim watch = Stopwatch.StartNew()
-            While FindWindow("あとで登録(&C)") IsNot Nothing AndAlso watch.Elapsed.TotalSeconds < 30
-                Threading.Thread.Sleep(200)
+            While Not IO.File.Exists("/tmp/.X11-unix/X" & number) AndAlso watch.Elapsed.TotalSeconds < 10
+                Threading.Thread.Sleep(100)
             End While
+            Dim start As New ProcessStartInfo("mono", $"""{app}/ZenginAdd.exe""") With {.UseShellExecute = False}
+            start.EnvironmentVariables("http_proxy") = Proxy
+            start.EnvironmentVariables("DISPLAY") = Display
+            program = Process.Start(start)
+            Click("あとで登録(&C)")
+            WaitForWindow("あとで登録(&C)", gone:=True)
             XDo($"mousemove --window {WaitForWindow("読込(&G)")} 5 5 key alt+h u")
             Click("Yes")
             Assert.True(program.WaitForExit(30000), "the program did not end for its restart")
@@ -103,8 +110,9 @@ Public Class UpdateTests
             Assert.Equal(newExe, IO.File.ReadAllBytes(app & "/ZenginAdd.exe"))
             Assert.True(IO.File.Exists(app & "/ZenginAdd.old"), "no ZenginAdd.old")
         Finally
-            If Not program.HasExited Then program.Kill()
+            If program IsNot Nothing AndAlso Not program.HasExited Then program.Kill()
             Process.Start("pkill", $"-f ""{app}/ZenginAdd.exe""").WaitForExit()
+            xvfb.Kill()
         End Try
     End Sub
 
