@@ -64,4 +64,53 @@ Public Class SplitTests
             End Sub)
         Assert.Equal({"データを分割取得してから実行して下さい。", "データを分割してから実行して下さい。"}, Messages)
     End Sub
+
+    <Fact>
+    Public Sub SplitSettingsAreStoredAndReadAtTheNextStart()
+        Harness.Run(
+            Sub()
+                Within(Of ZenginAdd.frmOptionBunkatu)(
+                    Sub(f)
+                        Assert.Equal({"101", "ﾎﾝﾃﾝ", "202", "ｼﾃﾝ", "", "0", "3"},
+                                     {f.txtNumber01.Text, f.txtName01.Text, f.txtNumber02.Text, f.txtName02.Text,
+                                      f.txtNumber12.Text, f.txtStart.Text, f.txtLength.Text})
+                        f.txtNumber12.Text = "12"
+                        f.txtName12.Text = "ｼﾞｭｳﾆ"
+                        f.txtStart.Text = "2"
+                        f.txtLength.Text = "2"
+                        f.cmdSave.PerformClick()
+                    End Sub)
+                Dim main = ShowMain()
+                Assert.True(main.cmdBunkatu.Visible)
+                main.mnuToolBunkatu.PerformClick()
+                main.Close()
+                Within(Of ZenginAdd.frmOptionBunkatu)(
+                    Sub(f)
+                        Assert.Equal({"12", "ｼﾞｭｳﾆ", "2", "2"}, {f.txtNumber12.Text, f.txtName12.Text, f.txtStart.Text, f.txtLength.Text})
+                    End Sub)
+                Array.Clear(ZenginAdd.basZenginAdd.strBunkatuCode, 0, 16)
+                ShowMain().mnuToolBunkatu.PerformClick()
+            End Sub)
+        Assert.Empty(Messages)
+    End Sub
+
+    <Fact>
+    Public Sub SplitSettingsRefuseANonNumericStartOrLength()
+        Dim before = IO.File.ReadAllText(IniPath())
+        Harness.Run(
+            Sub()
+                Within(Of ZenginAdd.frmOptionBunkatu)(
+                    Sub(f)
+                        f.txtStart.Text = "a"
+                        f.cmdSave.PerformClick()
+                        f.txtStart.Text = "0"
+                        f.txtLength.Text = ""
+                        f.cmdSave.PerformClick()
+                        Assert.True(f.Visible)
+                    End Sub)
+                ShowMain().mnuToolBunkatu.PerformClick()
+            End Sub)
+        Assert.Equal({"開始位置は数字を指定して下さい。", "長さは数字を指定して下さい。"}, Messages)
+        Assert.Equal(before, IO.File.ReadAllText(IniPath()))
+    End Sub
 End Class
