@@ -141,7 +141,7 @@ Module basBankData
             wc.Dispose()
 
             i = strHTML.IndexOf("提供版", 0)
-            If i = 0 Then
+            If i = -1 Then
             Else
                 j = strHTML.IndexOf(" は", i)
                 strBuff = strHTML.Substring(i, j - i)
@@ -255,6 +255,7 @@ Module basBankData
                 .codekubun = sjis.GetBytes("0")
                 .itakusyacode = sjis.GetBytes(strUserBankItakuNumber.Substring(0, 10))
                 .itakusyaname = sjis.GetBytes(strUserBankItakuName.PadRight(40))
+                ReDim Preserve .itakusyaname(39)
                 .Hikiotosibi = sjis.GetBytes(strNowBankHikiotoshiDay.Substring(0, 4))
                 .BankCode = sjis.GetBytes(strUserBankCode.Substring(0, 4))
                 .BankName = sjis.GetBytes(Space(15))
@@ -323,6 +324,7 @@ Module basBankData
                     End If
                     .KouzaNumber = sjis.GetBytes(strWKouza_Num.Substring(0, 7))
                     .YokinName = sjis.GetBytes(strWYokinName.PadRight(30))
+                    ReDim Preserve .YokinName(29)
                     .Kingaku = sjis.GetBytes(strWKingaku.Substring(0, 10))
                     If strWKokyaku_Number.Length = 0 Then
                         .Shinki = sjis.GetBytes("1")
@@ -362,7 +364,7 @@ Module basBankData
 
             With edRec
                 .datakubun = sjis.GetBytes("9")
-                .Dummy = sjis.GetBytes(Space(118))
+                .Dummy = sjis.GetBytes(Space(119))
                 .Crlf = sjis.GetBytes(vbCrLf)
             End With
 
@@ -445,6 +447,7 @@ Module basBankData
                 .codekubun = sjis.GetBytes("0")
                 .itakusyacode = sjis.GetBytes(strUserBankItakuNumber.Substring(0, 10))
                 .itakusyaname = sjis.GetBytes(strUserBankItakuName.PadRight(40))
+                ReDim Preserve .itakusyaname(39)
                 .Hikiotosibi = sjis.GetBytes(strNowBankHikiotoshiDay.Substring(0, 4))
                 .BankCode = sjis.GetBytes(strUserBankCode.Substring(0, 4))
                 .BankName = sjis.GetBytes(Space(15))
@@ -515,6 +518,7 @@ Module basBankData
                     End If
                     .KouzaNumber = sjis.GetBytes(strWKouza_Num.Substring(0, 7))
                     .YokinName = sjis.GetBytes(strWYokinName.PadRight(30))
+                    ReDim Preserve .YokinName(29)
                     .Kingaku = sjis.GetBytes(strWKingaku.Substring(0, 10))
                     If strNowBankHikiotoshiDate.Substring(0, 7) = strDgvHikiotoshibi.Substring(0, 7) Then
                         .Shinki = sjis.GetBytes("1")
@@ -554,7 +558,7 @@ Module basBankData
 
             With edRec
                 .datakubun = sjis.GetBytes("9")
-                .Dummy = sjis.GetBytes(Space(118))
+                .Dummy = sjis.GetBytes(Space(119))
                 .Crlf = sjis.GetBytes(vbCrLf)
             End With
 
@@ -636,6 +640,7 @@ Module basBankData
                 .codekubun = sjis.GetBytes("0")
                 .itakusyacode = sjis.GetBytes(strUserBankItakuNumber.Substring(0, 10))
                 .itakusyaname = sjis.GetBytes(strUserBankItakuName.PadRight(40))
+                ReDim Preserve .itakusyaname(39)
                 .Hikiotosibi = sjis.GetBytes(strNowBankHikiotoshiDay.Substring(0, 4))
                 .BankCode = sjis.GetBytes(strUserBankCode.Substring(0, 4))
                 .BankName = sjis.GetBytes(Space(15))
@@ -704,6 +709,7 @@ Module basBankData
                     End If
                     .KouzaNumber = sjis.GetBytes(strWKouza_Num.Substring(0, 7))
                     .YokinName = sjis.GetBytes(strWYokinName.PadRight(30))
+                    ReDim Preserve .YokinName(29)
                     .Kingaku = sjis.GetBytes(strWKingaku.Substring(0, 10))
                     If strNyukinbi = "1" Then
                         .Shinki = sjis.GetBytes("1")
@@ -772,13 +778,13 @@ Module basBankData
         Dim strBuff As String = ""
 
         Try
-            If File_Found(strfPath & "bank.dat") = True Then
-                File.Delete(strfPath & "bank.dat")
-            End If
-
-            strBuff = DownLoadFile_VBOnly(strBankURLData, strfPath & "bank.dat")
+            strBuff = DownLoadFile_VBOnly(strBankURLData, strfPath & "bank.new")
 
             If strBuff.Length = 0 Then
+                If File_Found(strfPath & "bank.dat") = True Then
+                    File.Delete(strfPath & "bank.dat")
+                End If
+                File.Move(strfPath & "bank.new", strfPath & "bank.dat")
                 MessageBox.Show("ダウンロード完了しました。", "完了", MessageBoxButtons.OK, MessageBoxIcon.Information)
                 i = 0
             Else
@@ -1004,12 +1010,12 @@ Module basBankData
                 strZenginHeadDummy = sjis.GetString(.Dummy) 'ダミー
             End With
 
-            FileClose(FF)
-
         Catch ex As Exception
             MessageBox.Show(ex.Message)
+            l_Ret = -1
         End Try
 
+        FileClose(FF)
         Cursor.Current = Cursors.Default
 
         Return l_Ret
@@ -1199,6 +1205,8 @@ Module basBankData
             Loop
 
             objDgv.Visible = True
+
+            l_Ret = l_Kensu + 1
 
         Catch ex As Exception
             MessageBox.Show(ex.Message)

@@ -80,6 +80,7 @@ Public Class frmMain
 
 
         Catch ex As Exception
+            MessageBox.Show("作成・保存できませんでした。" & vbCrLf & ex.Message, "エラー発生", MessageBoxButtons.OK, MessageBoxIcon.Warning)
         End Try
 
     End Sub
@@ -171,9 +172,8 @@ Public Class frmMain
 
             If dgvData.Rows.Count > 0 Then
 
-                ' "hh" is the 12-hour clock with no AM/PM marker, so the name includes the date
-                ' and a 12-hour time.
-                strFileName = "口座引落し一覧-" & Date.Now.ToString("yyyyMMdd-hhmmss") & ".csv"
+                ' The name includes the date and the 24-hour time.
+                strFileName = "口座引落し一覧-" & Date.Now.ToString("yyyyMMdd-HHmmss") & ".csv"
                 strFileFullName = Save_FileName(strFileName, Get_AppPath2, "CSVファイル(*.csv)|*.csv|すべてのファイル(*.*)|*.*", "保存ファイル名")
 
                 If strFileFullName.Length > 0 Then

@@ -73,6 +73,25 @@ Public Class MainWindowTests
     End Sub
 
     <Fact>
+    Public Sub CreateFitsAFullWidthNameIntoItsThirtyBytes()
+        Dim out = Folder & "/GASSAN.TXT"
+        IO.File.Delete(out)
+        Dim name = "山田　花子"
+        Dim record = Data("0001", "101", "1", "1000001", "", 1500, "0", "10100001", "0").Remove(50, 30).Insert(50, name & Space(20))
+        ZenginFile.Write(Folder & "/wide.txt", Header("1234567890", "ｶ)ﾃｽﾄ", "0125", "0009", "321", "2", "1112223"), record, Trailer(1, 1500), EndRecord())
+        Harness.Run(
+            Sub()
+                Dim main = ShowMain()
+                main.txtFileName.Text = Folder & "/wide.txt"
+                main.cmdGet.PerformClick()
+                main.cmdCreate.PerformClick()
+                Assert.Equal({"振替用データを作成し保存しました。"}, Messages)
+            End Sub)
+        Assert.Equal(record, ZenginFile.Read(out)(1))
+        Assert.Equal(4 * 122, New IO.FileInfo(out).Length)
+    End Sub
+
+    <Fact>
     Public Sub CreateStopsWithoutRowsOrFourCharacterDayAndKeepsTheOldFileOnNo()
         Dim out = Folder & "/GASSAN.TXT"
         IO.File.WriteAllText(out, "old")
@@ -87,8 +106,17 @@ Public Class MainWindowTests
                 main.txtHikiotoshiDay.Text = "0210"
                 Answers.Enqueue(DialogResult.No)
                 main.cmdCreate.PerformClick()
+                ' An old file that cannot be deleted (immutable) stops the create with its reason.
+                Diagnostics.Process.Start("chattr", "+i " & out).WaitForExit()
+                Answers.Enqueue(DialogResult.Yes)
+                Try
+                    main.cmdCreate.PerformClick()
+                Finally
+                    Diagnostics.Process.Start("chattr", "-i " & out).WaitForExit()
+                End Try
                 Assert.Equal({"データを取得してから実行して下さい。", "引落日を正しく指定して下さい。",
-                              "作成済みのファイルがあります。消去しますか？"}, Messages)
+                              "作成済みのファイルがあります。消去しますか？", "作成済みのファイルがあります。消去しますか？"}, Messages.Take(4))
+                Assert.StartsWith("作成・保存できませんでした。" & vbCrLf, Messages(4))
             End Sub)
         Assert.Equal("old", IO.File.ReadAllText(out))
     End Sub
