@@ -1,5 +1,8 @@
 Public Class frmBunkatu
 
+    ' The combo text that the rows in dgvData2 were extracted for; 作成 and CSV出力 name their files after it.
+    Private strCutText As String = ""
+
     Private Sub cmdClose_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles cmdClose.Click
         Me.Close()
     End Sub
@@ -13,7 +16,7 @@ Public Class frmBunkatu
                                 "開始チェック", MessageBoxButtons.OK, MessageBoxIcon.Exclamation)
                 Exit Sub
             End If
-            Dim strWcode As String = cmbBunkatu.Text
+            Dim strWcode As String = strCutText
             ' Combo items have the form "code-name", built in frmBunkatu_Load, and element 1 is
             ' the branch name used in the file name. A name that itself contains "-" keeps only
             ' the part before its first hyphen.
@@ -50,7 +53,7 @@ Public Class frmBunkatu
                 MessageBox.Show("作成・保存できませんでした。", "エラー発生", MessageBoxButtons.OK, MessageBoxIcon.Exclamation)
             End If
         Catch ex As Exception
-
+            MessageBox.Show("作成・保存できませんでした。" & vbCrLf & ex.Message, "エラー発生", MessageBoxButtons.OK, MessageBoxIcon.Exclamation)
         End Try
     End Sub
 
@@ -63,6 +66,7 @@ Public Class frmBunkatu
         ' as the code.
         strArray = strWcode.Split(CChar("-"))
         intRead = Copy_dgvData(strArray(0))
+        strCutText = strWcode
         ' Shows the number of rows extracted. It reads 0 both when nothing matched and when the
         ' copy failed.
         GroupBox3.Text = "対象データ " & CStr(intRead) & "件"
@@ -110,7 +114,7 @@ Public Class frmBunkatu
                                 MessageBoxIcon.Exclamation)
                 Exit Sub
             End If
-            Dim strWcode As String = cmbBunkatu.Text
+            Dim strWcode As String = strCutText
             strArray = strWcode.Split(CChar("-"))
             ' With no "-" in the text, the branch name is empty, giving a name like
             ' "口座引落し分割--<date>-<time>.csv".
@@ -121,7 +125,7 @@ Public Class frmBunkatu
             If dgvData2.Rows.Count > 0 Then
                 ' Date and time are in the suggested name so repeated exports of one branch get
                 ' different defaults.
-                strSaveFileName = "口座引落し分割-" & strArray(1) & "-" & Date.Now.ToString("yyyyMMdd-hhmmss") & ".csv"
+                strSaveFileName = "口座引落し分割-" & strArray(1) & "-" & Date.Now.ToString("yyyyMMdd-HHmmss") & ".csv"
                 strFileName = Save_FileName(strSaveFileName, Get_AppPath2, _
                                             "CSVファイル(*.csv)|*.csv|すべてのファイル(*.*)|*.*", "保存ファイル名")
                 ' An empty name skips saving without a message.
@@ -204,9 +208,9 @@ Public Class frmBunkatu
                 intWptrMax = .Rows.Count - 1
                 For intCnt = 0 To intWptrMax
                     strWork(11) = .Rows(intCnt).Cells(11).Value.ToString.Trim
-                    ' A customer number shorter than intBunkatuStart + intBunkatuLen makes
-                    ' Substring throw. That ends the whole copy through the Catch below.
-                    strKyoutenCode = strWork(11).Substring(intBunkatuStart, intBunkatuLen)
+                    ' A customer number shorter than intBunkatuStart + intBunkatuLen gives a shorter
+                    ' code, which does not match.
+                    strKyoutenCode = Mid(strWork(11), intBunkatuStart + 1, intBunkatuLen)
                     If strKyoutenCode = strWCode Then
                         ' intWptr starts at -1, so after each Add it is the index of the row just
                         ' appended. This holds only because dgvData2 was emptied first. Three

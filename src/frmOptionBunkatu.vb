@@ -13,6 +13,19 @@ Public Class frmOptionBunkatu
     Private Sub cmdSave_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles cmdSave.Click
         Dim intRet As Integer
 
+        ' Both numbers are checked before anything is parsed or saved. On failure a message is
+        ' shown and the dialog stays open, and Put_Sys_Bunkatu is not called.
+        If basNetKyoutuu.Is_Numeric(txtStart.Text) = False Then
+            MessageBox.Show("開始位置は数字を指定して下さい。", "指定エラー", _
+                            MessageBoxButtons.OK, MessageBoxIcon.Exclamation)
+            Exit Sub
+        End If
+        If basNetKyoutuu.Is_Numeric(txtLength.Text) = False Then
+            MessageBox.Show("長さは数字を指定して下さい。", "指定エラー", _
+                            MessageBoxButtons.OK, MessageBoxIcon.Exclamation)
+            Exit Sub
+        End If
+
         basZenginAdd.strBunkatuCode(1) = txtNumber01.Text
         basZenginAdd.strBunkatuCode(2) = txtNumber02.Text
         basZenginAdd.strBunkatuCode(3) = txtNumber03.Text
@@ -39,21 +52,9 @@ Public Class frmOptionBunkatu
         basZenginAdd.strBunkatuName(11) = txtName11.Text
         basZenginAdd.strBunkatuName(12) = txtName12.Text
 
-        ' Both numbers are checked before anything is parsed or saved. On failure a message is
-        ' shown and the dialog stays open, and Put_Sys_Bunkatu is not called.
-        If basNetKyoutuu.Is_Numeric(txtStart.Text) = False Then
-            MessageBox.Show("開始位置は数字を指定して下さい。", "指定エラー", _
-                            MessageBoxButtons.OK, MessageBoxIcon.Exclamation)
-            Exit Sub
-        End If
-        If basNetKyoutuu.Is_Numeric(txtLength.Text) = False Then
-            MessageBox.Show("長さは数字を指定して下さい。", "指定エラー", _
-                            MessageBoxButtons.OK, MessageBoxIcon.Exclamation)
-            Exit Sub
-        End If
         ' Start counts from 0, as its label says, so 0 is the first character of the field.
-        basZenginAdd.intBunkatuStart = Integer.Parse(txtStart.Text)
-        basZenginAdd.intBunkatuLen = Integer.Parse(txtLength.Text)
+        basZenginAdd.intBunkatuStart = CInt(Double.Parse(txtStart.Text, Globalization.NumberStyles.Any))
+        basZenginAdd.intBunkatuLen = CInt(Double.Parse(txtLength.Text, Globalization.NumberStyles.Any))
 
         intRet = basZenginAdd.Put_Sys_Bunkatu()
 

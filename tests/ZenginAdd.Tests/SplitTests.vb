@@ -24,7 +24,11 @@ Public Class SplitTests
             Sub()
                 Within(Of ZenginAdd.frmBunkatu)(
                     Sub(f)
-                        FileChoice = Sample(Folder & "/result1.txt")
+                        ' A customer number shorter than the code's start and length matches no code.
+                        ZenginFile.Write(Folder & "/result3.txt", Header("1234567890", "ｶ)ﾃｽﾄ", "0125", "0009", "321", "2", "1112223"),
+                                         Data("0001", "303", "1", "3000003", "ｻﾄｳ", 700, "0", "3", "0"),
+                                         Data("0001", "202", "2", "2000002", "ｽｽﾞｷ ﾊﾅｺ", 2500, "1", "20200002", "0"), Trailer(2, 3200), EndRecord())
+                        FileChoice = Folder & "/result3.txt"
                         f.cmdSansyo.PerformClick()
                         f.cmdGet.PerformClick()
                         Assert.Equal("読込みデータ  2件", f.GroupBox2.Text)
@@ -33,6 +37,8 @@ Public Class SplitTests
                         f.cmdCut.PerformClick()
                         Assert.Equal("対象データ 1件", f.GroupBox3.Text)
                         Assert.Equal("20200002", f.dgvData2.Rows(0).Cells(11).Value)
+                        ' The file is named after the branch that the rows were extracted for.
+                        f.cmbBunkatu.SelectedIndex = 0
                         f.cmdCreate.PerformClick()
                         FileChoice = csv
                         f.cmdOut.PerformClick()
@@ -76,7 +82,7 @@ Public Class SplitTests
                                       f.txtNumber12.Text, f.txtStart.Text, f.txtLength.Text})
                         f.txtNumber12.Text = "12"
                         f.txtName12.Text = "ｼﾞｭｳﾆ"
-                        f.txtStart.Text = "2"
+                        f.txtStart.Text = "2.0"
                         f.txtLength.Text = "2"
                         f.cmdSave.PerformClick()
                     End Sub)
@@ -101,6 +107,7 @@ Public Class SplitTests
             Sub()
                 Within(Of ZenginAdd.frmOptionBunkatu)(
                     Sub(f)
+                        f.txtNumber01.Text = "999"
                         f.txtStart.Text = "a"
                         f.cmdSave.PerformClick()
                         f.txtStart.Text = "0"
@@ -112,5 +119,6 @@ Public Class SplitTests
             End Sub)
         Assert.Equal({"開始位置は数字を指定して下さい。", "長さは数字を指定して下さい。"}, Messages)
         Assert.Equal(before, IO.File.ReadAllText(IniPath()))
+        Assert.Equal("101", ZenginAdd.basZenginAdd.strBunkatuCode(1))
     End Sub
 End Class
