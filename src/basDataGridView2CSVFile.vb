@@ -51,7 +51,7 @@ Module basDataGridView2CSVFile
                 .Visible = True
             End With
 
-            Dim MyReader As TextFieldParser = _
+            Using MyReader As TextFieldParser = _
                             New TextFieldParser(strWFile, _
                                     System.Text.Encoding.GetEncoding("Shift_JIS"))
             With MyReader
@@ -82,6 +82,7 @@ Module basDataGridView2CSVFile
                 End With
                 .Close()
             End With
+            End Using
 
         Catch ex As Exception
             objDGV.Visible = True
@@ -125,7 +126,7 @@ Module basDataGridView2CSVFile
             '[カーソルを砂時計にする]
             System.Windows.Forms.Cursor.Current = System.Windows.Forms.Cursors.WaitCursor
 
-            Dim MyReader As TextFieldParser = _
+            Using MyReader As TextFieldParser = _
                             New TextFieldParser(strWFile, _
                                     System.Text.Encoding.GetEncoding("Shift_JIS"))
             With MyReader
@@ -143,7 +144,7 @@ Module basDataGridView2CSVFile
                         If Not (blnFirst = 0) Then
                             c = currentRow.Length - 1
                             If currentRow(0).Trim.Length > 0 AndAlso _
-                               currentRow(1).Trim.Length > 0 Then
+                               (c = 0 OrElse currentRow(1).Trim.Length > 0) Then
                                 RowCount += 1
                                 '[行数を追加する]
                                 .Rows.Add()
@@ -163,9 +164,11 @@ Module basDataGridView2CSVFile
                 End With
                 .Close()
             End With
+            End Using
 
         Catch ex As Exception
             CSV2DGV2 = 0
+            objDGV.Visible = True
             Exit Function
         End Try
 
@@ -220,7 +223,7 @@ Module basDataGridView2CSVFile
             objDGV.Columns.Clear()
 
 
-            Dim MyReader As TextFieldParser = _
+            Using MyReader As TextFieldParser = _
                             New TextFieldParser(strWFile, _
                                     System.Text.Encoding.GetEncoding("Shift_JIS"))
             With MyReader
@@ -239,11 +242,11 @@ Module basDataGridView2CSVFile
                         c = currentRow.Length - 1
                         If blnFirst <> 0 Then
                             If currentRow(0).Trim.Length > 0 AndAlso _
-                               currentRow(1).Trim.Length > 0 Then
+                               (c = 0 OrElse currentRow(1).Trim.Length > 0) Then
                                 RowCount += 1
                                 '[行数を追加する]
                                 .Rows.Add()
-                                For index = 0 To c
+                                For index = 0 To Math.Min(c, .Columns.Count - 1)
                                     .Rows(RowCount).Cells(index).Value = currentRow(index)
                                 Next
                                 ColumnCount += 1
@@ -286,6 +289,7 @@ Module basDataGridView2CSVFile
                 End With
                 .Close()
             End With
+            End Using
 
         Catch ex As Exception
             CSV2DGV3 = 0
@@ -344,7 +348,7 @@ Module basDataGridView2CSVFile
             objDGV.Columns.Clear()
 
 
-            Dim MyReader As TextFieldParser = _
+            Using MyReader As TextFieldParser = _
                             New TextFieldParser(strWFile, _
                                     System.Text.Encoding.GetEncoding("Shift_JIS"))
             With MyReader
@@ -366,7 +370,7 @@ Module basDataGridView2CSVFile
                                 RowCount += 1
                                 '[行数を追加する]
                                 .Rows.Add()
-                                For index = 0 To c
+                                For index = 0 To Math.Min(c, .Columns.Count - 1)
                                     .Rows(RowCount).Cells(index).Value = currentRow(index)
                                 Next
                                 ColumnCount += 1
@@ -409,6 +413,7 @@ Module basDataGridView2CSVFile
                 End With
                 .Close()
             End With
+            End Using
 
         Catch ex As Exception
             CSV2DGV4 = 0

@@ -419,9 +419,9 @@ Module basNetKyoutuu
         End If
 
         If intWFlag = 1 Then
-            Convert_Data_in_String = strWDate.Substring(0, 10)
+            Convert_Data_in_String = strWDate.Substring(0, Math.Min(10, strWDate.Length))
         Else
-            Convert_Data_in_String = strWDate.Substring(0, 10)
+            Convert_Data_in_String = strWDate.Substring(0, Math.Min(10, strWDate.Length))
             Convert_Data_in_String = Convert_Data_in_String.Replace("/", "").Trim
         End If
 
@@ -480,6 +480,9 @@ Module basNetKyoutuu
             ElseIf g_strNengo = "4" Then
                 g_strGengo = "H"
                 g_strYouBi = "平成"
+            ElseIf g_strNengo = "5" Then
+                g_strGengo = "R"
+                g_strYouBi = "令和"
             End If
             If intwFlag = 1 Then							'和暦年月日
                 g_strWork = g_strYouBi & g_strNen & "年" & g_strTuki & "月" & g_strHi & "日"
@@ -509,8 +512,8 @@ Module basNetKyoutuu
     Public Function ConvertDate_Wareki(ByVal strWDate As String, ByVal intwFlag As Integer) As String
         Dim g_JpCalendar As New System.Globalization.JapaneseCalendar
         Dim g_StrYMD(3) As String
-        Dim g_StrWar() As String = {"明治", "大正", "昭和", "平成"}
-        Dim g_StrWar2() As String = {"M", "T", "S", "H"}
+        Dim g_StrWar() As String = {"明治", "大正", "昭和", "平成", "令和"}
+        Dim g_StrWar2() As String = {"M", "T", "S", "H", "R"}
         Dim g_strWork As String = ""
         Dim g_dtbWork As DateTime
 
@@ -629,8 +632,8 @@ Module basNetKyoutuu
     Public Function CovertData_YYYYMMDD_Wareki(ByVal strwData As String, ByVal intwFlag As Integer) As String
         Dim g_JpCalendar As New System.Globalization.JapaneseCalendar
         Dim g_StrYMD(3) As String
-        Dim g_StrWar() As String = {"明治", "大正", "昭和", "平成"}
-        Dim g_StrWar2() As String = {"M", "T", "S", "H"}
+        Dim g_StrWar() As String = {"明治", "大正", "昭和", "平成", "令和"}
+        Dim g_StrWar2() As String = {"M", "T", "S", "H", "R"}
         Dim g_dtbWork As DateTime
         Dim g_strWork As String = ""
         Dim g_strWork2 As String
@@ -700,8 +703,8 @@ Module basNetKyoutuu
     Public Function Convert_Date_Wareki(ByVal dtWork As DateTime, ByVal intWFlag As Integer) As String
         Dim g_JpCalendar As New System.Globalization.JapaneseCalendar
         Dim g_strWork As String
-        Dim g_StrWar As String() = {"明治", "大正", "昭和", "平成"}
-        Dim g_StrWar2 As String() = {"M", "T", "S", "H"}
+        Dim g_StrWar As String() = {"明治", "大正", "昭和", "平成", "令和"}
+        Dim g_StrWar2 As String() = {"M", "T", "S", "H", "R"}
 
         If intWFlag = 1 OrElse intWFlag = 5 OrElse intWFlag = 6 OrElse intWFlag = 8 Then
             g_strWork = g_StrWar(g_JpCalendar.GetEra(dtWork) - 1)
@@ -792,8 +795,8 @@ Module basNetKyoutuu
     Public Function Convert_Date_WarekiMonth(ByVal dtWork As DateTime, ByVal intWFlag As Integer) As String
         Dim g_JpCalendar As New System.Globalization.JapaneseCalendar
         Dim g_strWork As String
-        Dim g_strWar As String() = {"明治", "大正", "昭和", "平成"}
-        Dim g_strWar2 As String() = {"M", "T", "S", "H"}
+        Dim g_strWar As String() = {"明治", "大正", "昭和", "平成", "令和"}
+        Dim g_strWar2 As String() = {"M", "T", "S", "H", "R"}
 
         If intWFlag = 1 Then		 'YYYY年MM月
             g_strWork = g_strWar(g_JpCalendar.GetEra(dtWork) - 1)
@@ -802,7 +805,7 @@ Module basNetKyoutuu
         Else
             g_strWork = g_strWar2(g_JpCalendar.GetEra(dtWork) - 1)
             If intWFlag = 2 Then		 'YY/M
-                g_strWork &= g_JpCalendar.GetYear(dtWork).ToString & "/" & dtWork.ToString("M")
+                g_strWork &= g_JpCalendar.GetYear(dtWork).ToString & "/" & dtWork.ToString("%M")
             Else
                 g_strWork &= g_JpCalendar.GetYear(dtWork).ToString("D2") & "/" & dtWork.ToString("MM")
             End If
@@ -959,7 +962,7 @@ Module basNetKyoutuu
         End If
 
         If Is_Numeric(strWData) Then
-            g_intWork = Integer.Parse(strWData)
+            g_intWork = CInt(Double.Parse(strWData, Globalization.NumberStyles.Any))
             g_strResult = g_intWork.ToString(strWFormat)
         Else
             g_strResult = ""
@@ -981,7 +984,7 @@ Module basNetKyoutuu
         Dim g_strAry() As String = g_item.Split(New Char() {ChrW(&H3000)})
 
 
-        If g_strAry(1).Length > 0 Then
+        If g_strAry.Length > 1 AndAlso g_strAry(1).Length > 0 Then
             g_strWork = Convert_Romaji2(g_strAry(1))
             g_strWork = g_strWork.Replace("UU", "U")
             g_strWork = g_strWork.Replace("OU", "O")
@@ -1463,7 +1466,7 @@ Module basNetKyoutuu
     '================================================================================================================
     Public Function FormatJPCalendar(ByVal tday As DateTime, ByVal intWFlag As Integer) As String
         Dim iGN As Integer       '# Gengo Number #
-        Dim strGE(3) As String
+        Dim strGE(4) As String
 
         Dim jpc As New System.Globalization.JapaneseCalendar
         iGN = jpc.GetEra(tday)
@@ -1471,9 +1474,10 @@ Module basNetKyoutuu
         strGE(1) = "大正"
         strGE(2) = "昭和"
         strGE(3) = "平成"
+        strGE(4) = "令和"
 
         Select Case iGN
-            Case 1 To 4  '4は平成
+            Case 1 To 5  '5は令和
                 If intWFlag = 1 Then
                     Return String.Format("{0}{1:00}年M月d日", strGE(iGN - 1), jpc.GetYear(tday))
                 Else

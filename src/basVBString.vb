@@ -31,8 +31,8 @@ Friend Module basVBString
         bcList = scEncode.GetBytes(stTarget)
 
         ' iStart is 1-based as in MidB. For "ABあい", iStart 3 and iByteSize 2 give "あ".
-        ' iStart-1+iByteSize beyond the byte count throws ArgumentOutOfRangeException.
-        Return scEncode.GetString(bcList, iStart - 1, iByteSize)
+        ' A slice that runs past the byte count gives the bytes that are there.
+        Return scEncode.GetString(bcList, iStart - 1, Math.Min(iByteSize, bcList.Length - iStart + 1))
 
     End Function
 
@@ -56,8 +56,8 @@ Friend Module basVBString
         scEncode = Encoding.GetEncoding("Shift_JIS")
         bcList = scEncode.GetBytes(stTarget)
 
-        ' An iByteSize larger than the byte count throws rather than returning the whole string.
-        Return scEncode.GetString(bcList, 0, iByteSize)
+        ' An iByteSize larger than the byte count gives the whole string.
+        Return scEncode.GetString(bcList, 0, Math.Min(iByteSize, bcList.Length))
 
     End Function
 
@@ -82,8 +82,8 @@ Friend Module basVBString
         bcList = scEncode.GetBytes(stTarget)
 
         ' The start index is counted back from the end. For "ABあ" (4 bytes), iByteSize 2 starts at
-        ' index 2 and gives "あ". An iByteSize larger than the byte count gives a negative index
-        ' and throws.
+        ' index 2 and gives "あ". An iByteSize larger than the byte count gives the whole string.
+        iByteSize = Math.Min(iByteSize, bcList.Length)
         Return scEncode.GetString(bcList, bcList.Length - iByteSize, iByteSize)
 
     End Function
