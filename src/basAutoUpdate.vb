@@ -76,12 +76,12 @@ Module basAutoUpdate
 
             'Ver-の文字列があるか探す
             intPosition = DownloadString_var.IndexOf("Ver-", 0)
-            If intPosition <> 0 Then
+            If intPosition <> -1 Then
                 intPosition2 = DownloadString_var.IndexOf(" は", intPosition)
                 strVersion = DownloadString_var.Substring(intPosition, intPosition2 - intPosition)
             End If
 
-            If strVersion <> myVer Then
+            If strVersion <> "" AndAlso strVersion <> myVer Then
                 Check_Update = True
                 strUpdate_Version = strVersion
             Else
