@@ -246,14 +246,13 @@ Module basADOdotNet
     ''' Server database name.
     ''' </summary>
     Public Function Create_Connection_Access(ByVal strWDBPass As String) As String
-        ' Chr(34) wraps the file path in double quotes so spaces or semicolons in it do not
-        ' split the connection string.
-        Dim J34str_13B As String = Chr(34)
+        ' The file path is wrapped in double quotes (ControlChars.Quote) so spaces or semicolons in
+        ' it do not split the connection string.
         Dim strwsql As String
         If strWDBPass.Length = 0 Then
-            strwsql = "Provider=Microsoft.Jet.OLEDB.4.0;Data Source=" & J34str_13B & strDBFilename & J34str_13B
+            strwsql = "Provider=Microsoft.Jet.OLEDB.4.0;Data Source=" & ControlChars.Quote & strDBFilename & ControlChars.Quote
         Else
-            strwsql = "Provider=Microsoft.Jet.OLEDB.4.0;Data Source=" & J34str_13B & strDBFilename & J34str_13B & ";Jet OLEDB:Database Password=" & strWDBPass
+            strwsql = "Provider=Microsoft.Jet.OLEDB.4.0;Data Source=" & ControlChars.Quote & strDBFilename & ControlChars.Quote & ";Jet OLEDB:Database Password=" & strWDBPass
         End If
         Return strwsql
 
@@ -262,12 +261,11 @@ Module basADOdotNet
     ''' Same as Create_Connection_Access, but takes the file path as an argument.
     ''' </summary>
     Public Function Create_Connection_Access2(ByVal strWDBFile As String, ByVal strWDBPass As String) As String
-        Dim J34str_13B As String = Chr(34)
         Dim strwsql As String
         If strWDBPass.Length = 0 Then
-            strwsql = "Provider=Microsoft.Jet.OLEDB.4.0;Data Source=" & J34str_13B & strWDBFile & J34str_13B
+            strwsql = "Provider=Microsoft.Jet.OLEDB.4.0;Data Source=" & ControlChars.Quote & strWDBFile & ControlChars.Quote
         Else
-            strwsql = "Provider=Microsoft.Jet.OLEDB.4.0;Data Source=" & J34str_13B & strWDBFile & J34str_13B & ";Jet OLEDB:Database Password=" & strWDBPass
+            strwsql = "Provider=Microsoft.Jet.OLEDB.4.0;Data Source=" & ControlChars.Quote & strWDBFile & ControlChars.Quote & ";Jet OLEDB:Database Password=" & strWDBPass
         End If
         Return strwsql
 
@@ -277,13 +275,12 @@ Module basADOdotNet
     ''' Uses the ACE 12.0 provider instead of Jet 4.0, for formats such as .accdb.
     ''' </summary>
     Public Function Create_Connection_Access2007(ByVal strWDBFile As String, ByVal strWDBPass As String) As String
-        Dim J34str_13B As String = Chr(34)
         Dim strwsql As String
 
         If strWDBPass.Length = 0 Then
-            strwsql = "Provider=Microsoft.ACE.OLEDB.12.0; Data Source=" & J34str_13B & strWDBFile & J34str_13B & ";Persist Security Info=False"
+            strwsql = "Provider=Microsoft.ACE.OLEDB.12.0; Data Source=" & ControlChars.Quote & strWDBFile & ControlChars.Quote & ";Persist Security Info=False"
         Else
-            strwsql = "Provider=Microsoft.ACE.OLEDB.12.0; Data Source=" & J34str_13B & strWDBFile & J34str_13B & ";Jet OLEDB:Database Password=" & strWDBPass
+            strwsql = "Provider=Microsoft.ACE.OLEDB.12.0; Data Source=" & ControlChars.Quote & strWDBFile & ControlChars.Quote & ";Jet OLEDB:Database Password=" & strWDBPass
         End If
         Return strwsql
     End Function
@@ -291,13 +288,12 @@ Module basADOdotNet
     ''' Same as Create_Connection_Access2007 with Mode=READ, so the file opens read-only.
     ''' </summary>
     Public Function Create_Connection_Access2007R(ByVal strWDBFile As String, ByVal strWDBPass As String) As String
-        Dim J34str_13B As String = Chr(34)
         Dim strwsql As String
 
         If strWDBPass.Length = 0 Then
-            strwsql = "Provider=Microsoft.ACE.OLEDB.12.0; Data Source=" & J34str_13B & strWDBFile & J34str_13B & ";Persist Security Info=False" & ";Mode=READ"
+            strwsql = "Provider=Microsoft.ACE.OLEDB.12.0; Data Source=" & ControlChars.Quote & strWDBFile & ControlChars.Quote & ";Persist Security Info=False" & ";Mode=READ"
         Else
-            strwsql = "Provider=Microsoft.ACE.OLEDB.12.0; Data Source=" & J34str_13B & strWDBFile & J34str_13B & ";" & ";Mode=READ" & ";Jet OLEDB:Database Password=" & strWDBPass
+            strwsql = "Provider=Microsoft.ACE.OLEDB.12.0; Data Source=" & ControlChars.Quote & strWDBFile & ControlChars.Quote & ";" & ";Mode=READ" & ";Jet OLEDB:Database Password=" & strWDBPass
         End If
         Return strwsql
     End Function
@@ -324,7 +320,6 @@ Module basADOdotNet
     ''' goes into DBQ unquoted.
     ''' </summary>
     Public Function Create_Connection_EXCEL(ByVal strWFileName As String) As String
-        Dim J34str_13B As String = Chr(34)
         Dim strwsql As String
         strwsql = "Provider=MSDASQL;Driver={Microsoft Excel Driver (*.xls)};DBQ=" & strWFileName & ";ReadOnly=False;"
         Return strwsql
@@ -337,12 +332,11 @@ Module basADOdotNet
     ''' semicolons. HDR=YES takes the first sheet row as column names.
     ''' </summary>
     Public Function Create_Connection_EXCEL2003_2007(ByVal bln2007 As Boolean, ByVal strWFileName As String) As String
-        Dim J34str_13B As String = Chr(34)
         Dim strwsql As String
         If bln2007 Then
-            strwsql = "Provider=Microsoft.ACE.OLEDB.12.0;Data Source=" & J34str_13B & strWFileName & J34str_13B & ";Extended Properties=" & J34str_13B & "Excel 12.0;HDR=YES;" & J34str_13B & ";"
+            strwsql = "Provider=Microsoft.ACE.OLEDB.12.0;Data Source=" & ControlChars.Quote & strWFileName & ControlChars.Quote & ";Extended Properties=" & ControlChars.Quote & "Excel 12.0;HDR=YES;" & ControlChars.Quote & ";"
         Else
-            strwsql = "Provider=Microsoft.ACE.OLEDB.12.0;Data Source=" & J34str_13B & strWFileName & J34str_13B & ";Extended Properties=" & J34str_13B & "Excel 8.0;HDR=YES;" & J34str_13B & ";"
+            strwsql = "Provider=Microsoft.ACE.OLEDB.12.0;Data Source=" & ControlChars.Quote & strWFileName & ControlChars.Quote & ";Extended Properties=" & ControlChars.Quote & "Excel 8.0;HDR=YES;" & ControlChars.Quote & ";"
         End If
         Return strwsql
     End Function
@@ -354,7 +348,7 @@ Module basADOdotNet
     ''' </summary>
     Public Function Create_Connection_TextFile(ByVal strWPath As String) As String
         Dim strwsql As String
-        strwsql = "Provider=MSDASQL;Extended Properties=" & Chr(34) & "Text;HDR=YES;FMT=Delimited" & Chr(34)
+        strwsql = "Provider=MSDASQL;Extended Properties=" & ControlChars.Quote & "Text;HDR=YES;FMT=Delimited" & ControlChars.Quote
         strwsql = strwsql & ";DRIVER={Microsoft Text Driver (*.txt; *.csv)};DBQ=" & strWPath
 
         Return strwsql
