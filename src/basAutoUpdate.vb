@@ -54,7 +54,7 @@ Module basAutoUpdate
 
 
     Public Function Check_Update() As Boolean
-        Dim DownloadString_var As String
+        Dim strHTML As String
         Dim intPosition As Integer
         Dim intPosition2 As Integer
         Dim strVersion As String = ""
@@ -71,14 +71,14 @@ Module basAutoUpdate
             'Ver-が入ってるURLを取得する
             Dim Client As System.Net.WebClient = New Net.WebClient
             Client.Encoding = System.Text.Encoding.GetEncoding(932)
-            DownloadString_var = Client.DownloadString(strUpdateURL)
+            strHTML = Client.DownloadString(strUpdateURL)
             Client.Dispose()
 
             'Ver-の文字列があるか探す
-            intPosition = DownloadString_var.IndexOf("Ver-", 0)
+            intPosition = strHTML.IndexOf("Ver-", 0)
             If intPosition <> -1 Then
-                intPosition2 = DownloadString_var.IndexOf(" は", intPosition)
-                strVersion = DownloadString_var.Substring(intPosition, intPosition2 - intPosition)
+                intPosition2 = strHTML.IndexOf(" は", intPosition)
+                strVersion = strHTML.Substring(intPosition, intPosition2 - intPosition)
             End If
 
             If strVersion <> "" AndAlso strVersion <> myVer Then

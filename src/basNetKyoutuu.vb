@@ -459,7 +459,7 @@ Module basNetKyoutuu
         Dim g_strNen As String
         Dim g_strTuki As String
         Dim g_strHi As String
-        Dim g_strYouBi As String = ""
+        Dim g_strGengoName As String = ""
 
         Dim g_dtbWork As DateTime
 
@@ -470,28 +470,28 @@ Module basNetKyoutuu
             g_strHi = strwDate.Substring(5, 2)
             If g_strNengo = "1" Then
                 g_strGengo = "M"
-                g_strYouBi = "明治"
+                g_strGengoName = "明治"
             ElseIf g_strNengo = "2" Then
                 g_strGengo = "T"
-                g_strYouBi = "大正"
+                g_strGengoName = "大正"
             ElseIf g_strNengo = "3" Then
                 g_strGengo = "S"
-                g_strYouBi = "昭和"
+                g_strGengoName = "昭和"
             ElseIf g_strNengo = "4" Then
                 g_strGengo = "H"
-                g_strYouBi = "平成"
+                g_strGengoName = "平成"
             ElseIf g_strNengo = "5" Then
                 g_strGengo = "R"
-                g_strYouBi = "令和"
+                g_strGengoName = "令和"
             End If
             If intwFlag = 1 Then							'和暦年月日
-                g_strWork = g_strYouBi & g_strNen & "年" & g_strTuki & "月" & g_strHi & "日"
+                g_strWork = g_strGengoName & g_strNen & "年" & g_strTuki & "月" & g_strHi & "日"
             ElseIf intwFlag = 2 Then							'年号略号
                 g_strWork = g_strGengo & g_strNen & "/" & g_strTuki & "/" & g_strHi
             ElseIf intwFlag = 3 Then							'年号略号年月
                 g_strWork = g_strGengo & g_strNen & "/" & g_strTuki & "/01"
             ElseIf intwFlag = 4 Then							'年月
-                g_strWork = g_strYouBi & g_strNen & "年" & g_strTuki & "月"
+                g_strWork = g_strGengoName & g_strNen & "年" & g_strTuki & "月"
             ElseIf intwFlag = 5 Then							' 西暦yyyyMMdd
                 g_dtbWork = DateTime.Parse(g_strGengo & g_strNen & "/" & g_strTuki & "/" & g_strHi)
                 g_strWork = g_dtbWork.ToString("yyyyMMdd")
@@ -1288,7 +1288,7 @@ Module basNetKyoutuu
         Dim g_intWork As Integer = 0
         Dim g_strWork As String = ""
         Dim g_decWork As Decimal = 0
-        Dim g_decWork2 As String = ""
+        Dim g_strFormat As String = ""
 
         Convert_Suti = ""
 
@@ -1301,20 +1301,20 @@ Module basNetKyoutuu
                         If intWFlag = 1 Then
                             g_strWork = ""
                         Else
-                            g_decWork2 = StrDup(1, "0"c)
+                            g_strFormat = StrDup(1, "0"c)
                             If intWKeta2 > 0 Then
-                                g_decWork2 &= "." & StrDup(intWKeta2, "0"c)
+                                g_strFormat &= "." & StrDup(intWKeta2, "0"c)
                             End If
-                            g_strWork = g_decWork.ToString(g_decWork2)
+                            g_strWork = g_decWork.ToString(g_strFormat)
                         End If
                     Else
-                        g_decWork2 = "#0"
+                        g_strFormat = "#0"
                         If strWData.IndexOf("."c) >= 0 Then
                             If intWKeta2 > 0 Then
-                                g_decWork2 &= "." & StrDup(intWKeta2, "0"c)
+                                g_strFormat &= "." & StrDup(intWKeta2, "0"c)
                             End If
                         End If
-                        g_strWork = g_decWork.ToString(g_decWork2)
+                        g_strWork = g_decWork.ToString(g_strFormat)
                     End If
                 Else
                     g_strWork = strWData

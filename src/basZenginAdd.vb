@@ -22,10 +22,10 @@ Module basZenginAdd
         Dim intRes As Integer
         Dim int_Row_Code As Integer
         Dim strfile As String
-        Dim strCom As String
+        Dim strfPath As String
         Dim buf As New System.Text.StringBuilder
-        Dim TXTBX_BANNUM As String
-        TXTBX_BANNUM = ""
+        Dim strRowNumber As String
+        strRowNumber = ""
         int_Row_Code = 0
         For int_Row_Code = 0 To 15
             strBunkatuCode(int_Row_Code) = ""
@@ -35,21 +35,21 @@ Module basZenginAdd
         ' terminating null.
         buf.Capacity = 256
 
-        strCom = basNetKyoutuu.Get_AppPath2
-        If strCom.EndsWith("\") = False Then
-            strCom = strCom & "\"
+        strfPath = basNetKyoutuu.Get_AppPath2
+        If strfPath.EndsWith("\") = False Then
+            strfPath = strfPath & "\"
         End If
-        strfile = strCom & basNetKyoutuu.Get_AppExeName2 & ".ini"
+        strfile = strfPath & basNetKyoutuu.Get_AppExeName2 & ".ini"
 
         For int_Row_Code = 1 To 15
             ' Format "00" pads the key suffix, e.g. 7 becomes "07".
-            TXTBX_BANNUM = int_Row_Code.ToString("00")
+            strRowNumber = int_Row_Code.ToString("00")
 
-            strItem = "BunkatuCode" & TXTBX_BANNUM
+            strItem = "BunkatuCode" & strRowNumber
             intRes = GetPrivateProfileString("Option", strItem, "", buf, buf.Capacity, strfile)      '分割区分コード
             strBunkatuCode(int_Row_Code) = buf.ToString
 
-            strItem = "BunkatuName" & TXTBX_BANNUM
+            strItem = "BunkatuName" & strRowNumber
             intRes = GetPrivateProfileString("Option", strItem, "", buf, buf.Capacity, strfile)      '分割区分名称
             strBunkatuName(int_Row_Code) = buf.ToString
 
@@ -73,16 +73,16 @@ Module basZenginAdd
         Dim strItem As String
         Dim int_Row_Code As Integer
         Dim strfile As String
-        Dim TXTBX_BANNUM As String
-        TXTBX_BANNUM = ""
+        Dim strRowNumber As String
+        strRowNumber = ""
         int_Row_Code = 0
         strfile = basNetKyoutuu.Get_AppPath2
         strfile = strfile & "\" & basNetKyoutuu.Get_AppExeName2 & ".ini"
         For int_Row_Code = 1 To 15
-            TXTBX_BANNUM = int_Row_Code.ToString("00")
-            strItem = "BunkatuCode" & TXTBX_BANNUM
+            strRowNumber = int_Row_Code.ToString("00")
+            strItem = "BunkatuCode" & strRowNumber
             intRes = WritePrivateProfileString("Option", strItem, strBunkatuCode(int_Row_Code), strfile)
-            strItem = "BunkatuName" & TXTBX_BANNUM
+            strItem = "BunkatuName" & strRowNumber
             intRes = WritePrivateProfileString("Option", strItem, strBunkatuName(int_Row_Code), strfile)
 
             strItem = "BunkatuStart"

@@ -146,11 +146,11 @@ Public Class frmBunkatu
     End Sub
     Private Sub cmdSansyo_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles cmdSansyo.Click
         Dim strFileName As String
-        Dim strKDD As String
+        Dim strFilter As String
 
-        strKDD = "すべてのファイル(*.*)|*.*"
+        strFilter = "すべてのファイル(*.*)|*.*"
         ' Offers strUserBankFileName as the starting file name.
-        strFileName = Get_FileName(strUserBankFileName, Get_AppPath2(), strKDD, "口座振替結果ファイルの指定")
+        strFileName = Get_FileName(strUserBankFileName, Get_AppPath2(), strFilter, "口座振替結果ファイルの指定")
         If strFileName.Length > 0 Then
             txtFileName.Text = strFileName
         End If
