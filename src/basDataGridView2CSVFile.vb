@@ -253,7 +253,7 @@ Module basDataGridView2CSVFile
                             End If
                         Else
                             '列幅算出
-                            intW = CInt(Math.Floor(CDbl(.Width / (c + 1))))
+                            intW = CInt(Math.Floor(.Width / (c + 1)))
                             '[最初の行で列を生成する]
                             For i = 0 To c
                                 .Columns.Add("column" & (i + 1).ToString, "column" & (i + 1).ToString)
@@ -377,7 +377,7 @@ Module basDataGridView2CSVFile
                             End If
                         Else
                             '列幅算出
-                            intW = CInt(Math.Floor(CDbl(.Width / (c + 1))))
+                            intW = CInt(Math.Floor(.Width / (c + 1)))
                             '[最初の行で列を生成する]
                             For i = 0 To c
                                 .Columns.Add("column" & (i + 1).ToString, "column" & (i + 1).ToString)
@@ -474,7 +474,7 @@ Module basDataGridView2CSVFile
         '[カーソルを砂時計にする]
         System.Windows.Forms.Cursor.Current = System.Windows.Forms.Cursors.WaitCursor
 
-        Dim intW As Integer = CInt(Math.Floor(CDbl(objWDGV.Width / intWRowCount)))
+        Dim intW As Integer = CInt(Math.Floor(objWDGV.Width / intWRowCount))
         With objWDGV
             For i As Integer = 1 To intWRowCount
                 .Columns.Add("column" & i.ToString, "column" & i.ToString)

@@ -87,7 +87,7 @@ Module basNetKyoutuu
         Dim g_dtWAdd As DateTime
 
         g_dtWAdd = DateTime.Parse(strWDate)
-        g_dtWAdd = g_dtWAdd.AddDays(Convert.ToDouble(intWAdd))
+        g_dtWAdd = g_dtWAdd.AddDays(intWAdd)
         Return g_dtWAdd.ToString("yyyy/MM/dd")
     End Function
     '======================================
@@ -165,8 +165,8 @@ Module basNetKyoutuu
             If IsNothing(dtBirthDate) OrElse IsNothing(dtWDate) Then
                 g_intAge = -1
             Else
-                g_intAge = Integer.Parse(CStr(DateDiff("yyyy", dtBirthDate, dtWDate,
-                                   FirstDayOfWeek.Sunday, FirstWeekOfYear.Jan1)))
+                g_intAge = CInt(DateDiff("yyyy", dtBirthDate, dtWDate,
+                                   FirstDayOfWeek.Sunday, FirstWeekOfYear.Jan1))
 
                 If dtWDate < DateSerial(dtWDate.Year, dtBirthDate.Month, dtBirthDate.Day) Then
                     g_intAge = g_intAge - 1

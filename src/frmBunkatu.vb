@@ -20,7 +20,7 @@ Public Class frmBunkatu
             ' Combo items have the form "code-name", built in frmBunkatu_Load, and element 1 is
             ' the branch name used in the file name. A name that itself contains "-" keeps only
             ' the part before its first hyphen.
-            strArray = strWcode.Split(CChar("-"))
+            strArray = strWcode.Split("-"c)
             If strArray.Length < 2 Then
                 ' With no "-" in the text, the array is padded to two elements so the file name
                 ' falls back to "分割データ-未定ファイル.txt".
@@ -64,12 +64,12 @@ Public Class frmBunkatu
         Dim strWcode As String = cmbBunkatu.Text
         ' Only the code part before the first "-" is matched. Text without a hyphen is used whole
         ' as the code.
-        strArray = strWcode.Split(CChar("-"))
+        strArray = strWcode.Split("-"c)
         intRead = Copy_dgvData(strArray(0))
         strCutText = strWcode
         ' Shows the number of rows extracted. It reads 0 both when nothing matched and when the
         ' copy failed.
-        GroupBox3.Text = "対象データ " & CStr(intRead) & "件"
+        GroupBox3.Text = "対象データ " & intRead & "件"
 
     End Sub
 
@@ -96,7 +96,7 @@ Public Class frmBunkatu
 
             ' Reloads the same file for its records and shows their count.
             intRead = Get_ZenginFDData2Dgv(txtFileName.Text, dgvData)
-            GroupBox2.Text = "読込みデータ  " & CStr(intRead) & "件"
+            GroupBox2.Text = "読込みデータ  " & intRead & "件"
 
         Catch ex As Exception
 
@@ -115,7 +115,7 @@ Public Class frmBunkatu
                 Exit Sub
             End If
             Dim strWcode As String = strCutText
-            strArray = strWcode.Split(CChar("-"))
+            strArray = strWcode.Split("-"c)
             ' With no "-" in the text, the branch name is empty, giving a name like
             ' "口座引落し分割--<date>-<time>.csv".
             If strArray.Length < 2 Then
