@@ -219,7 +219,6 @@ Module basBankData
         Dim lngKingaku As Integer
         Dim lngEGT As Integer = 0
 
-        Dim i As Integer
         Dim intSuu As Integer
         Dim strWBank_Code As String
         Dim strWBank_Name As String = Space(15)
@@ -411,7 +410,6 @@ Module basBankData
         Dim lngKingaku As Integer
         Dim lngEGT As Integer = 0
 
-        Dim i As Integer
         Dim intSuu As Integer
         Dim strWBank_Code As String
         Dim strWBank_Name As String = Space(15)
@@ -604,7 +602,6 @@ Module basBankData
         Dim lngKingaku As Integer
         Dim lngEGT As Integer = 0
 
-        Dim i As Integer
         Dim intSuu As Integer
         Dim strWBank_Code As String
         Dim strWBank_Name As String = Space(15)
@@ -773,7 +770,6 @@ Module basBankData
 
     Public Function Download_BankData() As Integer
         Dim i As Integer = 0
-        Dim strResult As String
         Dim strfPath As String = Get_AppPath2() & "\"
         Dim strBuff As String = ""
 
@@ -1026,16 +1022,10 @@ Module basBankData
                                          ByVal objDgv As DataGridView) As Integer
         Dim FF As Integer
         Dim l_ZenginDetail As DataDetail
-        Dim l_ZenginDetail2 As DataDetail
-        Dim RecLen As Integer
-        Dim RecLen_Head As Integer
-        Dim RecLen_Detail As Integer
-        Dim RecLen_End As Integer
         Dim l_Ret As Integer
         Dim i As Integer
         Dim lngCount As Integer
         Dim l_Kensu As Integer
-        Dim lngGT As Integer
         Dim strWData As String
 
         FF = FreeFile()
@@ -1124,16 +1114,10 @@ Module basBankData
                                           ByVal chkClear As Boolean) As Integer
         Dim FF As Integer
         Dim l_ZenginDetail As DataDetail
-        Dim l_ZenginDetail2 As DataDetail
-        Dim RecLen As Integer
-        Dim RecLen_Head As Integer
-        Dim RecLen_Detail As Integer
-        Dim RecLen_End As Integer
         Dim l_Ret As Integer
         Dim i As Integer
         Dim lngCount As Integer
         Dim l_Kensu As Integer
-        Dim lngGT As Integer
         Dim strWData As String
 
         FF = FreeFile()

@@ -191,7 +191,6 @@ Module basNetKyoutuu
     '================================================================================================================
     Public Function Calc_Days(ByVal dtWStartDay As DateTime, ByVal dtWEndDay As DateTime) As Integer
         Dim g_intDays As Integer
-        Dim g_times As TimeSpan
 
         g_intDays = Convert.ToInt32((dtWEndDay - dtWStartDay).TotalDays) + 1
         Return g_intDays
@@ -205,7 +204,6 @@ Module basNetKyoutuu
     '================================================================================================================
     Public Function Calc_Minute(ByVal dtWStartTime As DateTime, ByVal dtWEndTime As DateTime) As Integer
         Dim g_intMinutes As Integer
-        Dim g_times As TimeSpan
 
         g_intMinutes = Convert.ToInt32((dtWEndTime - dtWStartTime).TotalMinutes)
         Return g_intMinutes
